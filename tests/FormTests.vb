@@ -16,6 +16,12 @@ Public Class FormTests
         Return files
     End Function
 
+    ' The log is empty and the data file has lost its zero tail.
+    Private Shared Sub AssertCleaned(ByVal files As String())
+        Assert.Equal({CByte(1), CByte(2), CByte(3)}, File.ReadAllBytes(files(0)))
+        Assert.Empty(File.ReadAllBytes(files(1)))
+    End Sub
+
     ' Clicks 清理日志 and returns the text of the message box it shows.
     Private Shared Function CleanLog(ByVal frm As RenmeTia.Form1, ByVal database As String) As String
         Dim text As String = Nothing
@@ -76,8 +82,7 @@ Public Class FormTests
         Dim frm = ShownForm()
         frm.sqlpass.Text = "secret"
         Assert.Equal("成功!日志清除完毕!", CleanLog(frm, "shop]1"))
-        Assert.Equal({CByte(1), CByte(2), CByte(3)}, File.ReadAllBytes(files(0)))
-        Assert.Empty(File.ReadAllBytes(files(1)))
+        AssertCleaned(files)
     End Sub
 
     <Fact> Public Sub CleanLogWithWindowsSignIn()
@@ -85,8 +90,7 @@ Public Class FormTests
         Dim frm = ShownForm()
         frm.sqlyw.PerformClick()
         Assert.Equal("成功!日志清除完毕!", CleanLog(frm, "win"))
-        Assert.Equal({CByte(1), CByte(2), CByte(3)}, File.ReadAllBytes(files(0)))
-        Assert.Empty(File.ReadAllBytes(files(1)))
+        AssertCleaned(files)
     End Sub
 
     <Fact> Public Sub CleanLogFailuresLeaveFilesAsTheyWere()
