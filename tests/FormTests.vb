@@ -43,6 +43,7 @@ Public Class FormTests
         frm.Dispose()
         Return text
     End Function
+
     Private Shared Function ShownForm() As RenmeTia.Form1
         Dim frm As New RenmeTia.Form1()
         frm.Show()
