@@ -59,7 +59,7 @@ Partial Public Class Form1
             mycomm.Connection.Close()
             MessageBox.Show("成功!日志清除完毕!")
         Catch e1 As Exception
-            MessageBox.Show("数据库清理日志失败,错误信息:" & e1.Message.ToString)
+            MessageBox.Show("数据库清理日志失败,错误信息:" & e1.Message)
         End Try
         ' Disposal runs after both success and failure because the Catch does not rethrow.
         myconn.Dispose()
